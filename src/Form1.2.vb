@@ -114,6 +114,14 @@ Partial Public Class Form1
         FirmwareUpdate()
     End Sub
 
+    Private Sub UpdateToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles UpdateToolStripMenuItem.Click
+        FirmwareUpdate()
+    End Sub
+
+    Private Sub dash_Click(ByVal sender As Object, ByVal e As EventArgs) Handles dash.Click
+        TabControl1.SelectTab(GenpulseDashTab)
+    End Sub
+
     Private Sub Fault_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Fault.Click
         WriteSingleRegister(100, 1, 0)
     End Sub

@@ -14,8 +14,9 @@ Partial Public Class Form1
     ''' The bound of 6 gives seven slots; Form1_Load fills indices 0 to 5 with the default input
     ''' names.
     ''' </summary>
-    Dim inputlabels(6) As String
-    Dim labelflag As Boolean = False
+    Friend inputlabels(6) As String
+    Friend labelflag As Boolean = False
+    Dim response1 As Integer
     Public WithEvents EAR As New EmbeddedAssemblyResolverClass
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         ' These pages stay hidden until a device type is picked in VCOD.
@@ -517,8 +518,8 @@ Partial Public Class Form1
         End If
     End Sub
 
-    Dim packedbits1 As UShort
-    Dim packedbits2 As UShort
+    Friend packedbits1 As UShort
+    Friend packedbits2 As UShort
     ''' <summary>
     ''' Each checked box in GroupBox10 and GroupBox11 adds its Tag value. Each Tag must be a
     ''' distinct single-bit number outside bits 12 to 15 for the sum to act as a bitwise OR.
