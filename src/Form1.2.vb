@@ -272,12 +272,14 @@ Partial Public Class Form1
             NoModemToolStripMenuItem1.Visible = False
             TabControl1.TabPages.Add(GenpulseTab)
             TabControl1.TabPages.Add(GenpulseDashTab)
+            ' Selected before the other pages go: Mono keeps index 0 when the selected first page is
+            ' removed, and would neither show this page nor raise Selected for it.
+            TabControl1.SelectTab(GenpulseTab)
             TabControl1.TabPages.Remove(EthernetTab)
             TabControl1.TabPages.Remove(WirelessTab)
             TabControl1.TabPages.Remove(ModemPage)
             TabControl1.TabPages.Remove(ModbusTab)
 
-            TabControl1.SelectTab(GenpulseTab)
         End If
     End Sub
 
@@ -304,6 +306,9 @@ Partial Public Class Form1
             NoModemToolStripMenuItem1.Visible = False
 
             TabControl1.TabPages.Add(ASCODashTab)
+            ' Selected before the other pages go: Mono keeps index 0 when the selected first page is
+            ' removed, and would neither show this page nor raise Selected for it.
+            TabControl1.SelectTab(ASCODashTab)
             TabControl1.TabPages.Remove(GenpulseTab)
             TabControl1.TabPages.Remove(GenpulseDashTab)
             TabControl1.TabPages.Remove(EthernetTab)
@@ -311,7 +316,6 @@ Partial Public Class Form1
             TabControl1.TabPages.Remove(ModemPage)
             TabControl1.TabPages.Remove(ModbusTab)
 
-            TabControl1.SelectTab(ASCODashTab)
         End If
     End Sub
     Private Sub WithModemToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles WithModemToolStripMenuItem.Click

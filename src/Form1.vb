@@ -116,6 +116,8 @@ Partial Public Class Form1
             TabControl1.TabPages.Remove(GenpulseDashTab)
             TabControl1.TabPages.Add(WirelessTab)
             TabControl1.TabPages.Insert(0, ModemPage)
+            ' Mono does not show a page put in at the selected index until the selection moves.
+            TabControl1.SelectTab(EthernetTab)
             TabControl1.SelectTab(ModemPage)
 
             BaudMenu.Enabled = True
