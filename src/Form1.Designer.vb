@@ -559,7 +559,6 @@ Partial Class Form1
         Me.VCOD.Location = New Point(126, 103)
         Me.VCOD.Name = "VCOD"
         Me.VCOD.Size = New Size(140, 21)
-        Me.VCOD.DropDownStyle = ComboBoxStyle.DropDownList
         Me.Label22.Location = New Point(8, 133)
         Me.Label22.Name = "Label22"
         Me.Label22.Size = New Size(114, 17)
@@ -568,7 +567,6 @@ Partial Class Form1
         Me.VCOZ.Location = New Point(126, 130)
         Me.VCOZ.Name = "VCOZ"
         Me.VCOZ.Size = New Size(140, 21)
-        Me.VCOZ.DropDownStyle = ComboBoxStyle.DropDownList
         Me.GroupBox6.Controls.Add(Me.Label13)
         Me.GroupBox6.Controls.Add(Me.VCOL)
         Me.GroupBox6.Controls.Add(Me.Label14)
@@ -717,7 +715,6 @@ Partial Class Form1
         Me.VCB1.Location = New Point(126, 22)
         Me.VCB1.Name = "VCB1"
         Me.VCB1.Size = New Size(140, 21)
-        Me.VCB1.DropDownStyle = ComboBoxStyle.DropDownList
         Me.Label88.Location = New Point(8, 52)
         Me.Label88.Name = "Label88"
         Me.Label88.Size = New Size(114, 17)
@@ -726,7 +723,6 @@ Partial Class Form1
         Me.VCB2.Location = New Point(126, 49)
         Me.VCB2.Name = "VCB2"
         Me.VCB2.Size = New Size(140, 21)
-        Me.VCB2.DropDownStyle = ComboBoxStyle.DropDownList
         Me.Label89.Location = New Point(8, 79)
         Me.Label89.Name = "Label89"
         Me.Label89.Size = New Size(114, 17)
@@ -735,7 +731,6 @@ Partial Class Form1
         Me.VCBC.Location = New Point(126, 76)
         Me.VCBC.Name = "VCBC"
         Me.VCBC.Size = New Size(140, 21)
-        Me.VCBC.DropDownStyle = ComboBoxStyle.DropDownList
         Me.GroupBox20.Controls.Add(Me.Label87)
         Me.GroupBox20.Controls.Add(Me.VCB1)
         Me.GroupBox20.Controls.Add(Me.Label88)
@@ -771,7 +766,6 @@ Partial Class Form1
         Me.VCWS.Location = New Point(126, 22)
         Me.VCWS.Name = "VCWS"
         Me.VCWS.Size = New Size(140, 21)
-        Me.VCWS.DropDownStyle = ComboBoxStyle.DropDownList
         Me.Label8.Location = New Point(8, 52)
         Me.Label8.Name = "Label8"
         Me.Label8.Size = New Size(114, 17)
@@ -868,7 +862,6 @@ Partial Class Form1
         Me.VCB4.Location = New Point(126, 76)
         Me.VCB4.Name = "VCB4"
         Me.VCB4.Size = New Size(140, 21)
-        Me.VCB4.DropDownStyle = ComboBoxStyle.DropDownList
         Me.GroupBox22.Controls.Add(Me.Label91)
         Me.GroupBox22.Controls.Add(Me.VCWL)
         Me.GroupBox22.Controls.Add(Me.Label95)
@@ -949,7 +942,6 @@ Partial Class Form1
         Me.VCB3.Location = New Point(126, 76)
         Me.VCB3.Name = "VCB3"
         Me.VCB3.Size = New Size(140, 21)
-        Me.VCB3.DropDownStyle = ComboBoxStyle.DropDownList
         Me.GroupBox21.Controls.Add(Me.Label90)
         Me.GroupBox21.Controls.Add(Me.VCEL)
         Me.GroupBox21.Controls.Add(Me.Label81)
@@ -1190,7 +1182,6 @@ Partial Class Form1
         Me.An1EN.Location = New Point(144, 40)
         Me.An1EN.Name = "An1EN"
         Me.An1EN.Size = New Size(90, 21)
-        Me.An1EN.DropDownStyle = ComboBoxStyle.DropDownList
         Me.An1H.Location = New Point(240, 40)
         Me.An1H.Name = "An1H"
         Me.An1H.Size = New Size(52, 21)
@@ -1204,7 +1195,6 @@ Partial Class Form1
         Me.An2EN.Location = New Point(144, 72)
         Me.An2EN.Name = "An2EN"
         Me.An2EN.Size = New Size(90, 21)
-        Me.An2EN.DropDownStyle = ComboBoxStyle.DropDownList
         Me.An2H.Location = New Point(240, 72)
         Me.An2H.Name = "An2H"
         Me.An2H.Size = New Size(52, 21)
@@ -1234,12 +1224,10 @@ Partial Class Form1
         Me.Dg1EN.Location = New Point(134, 22)
         Me.Dg1EN.Name = "Dg1EN"
         Me.Dg1EN.Size = New Size(90, 21)
-        Me.Dg1EN.DropDownStyle = ComboBoxStyle.DropDownList
         Me.Dg1P.Items.AddRange(New Object() {"Normally Open", "Normally Closed"})
         Me.Dg1P.Location = New Point(230, 22)
         Me.Dg1P.Name = "Dg1P"
         Me.Dg1P.Size = New Size(120, 21)
-        Me.Dg1P.DropDownStyle = ComboBoxStyle.DropDownList
         Me.Dg2Name.Location = New Point(8, 52)
         Me.Dg2Name.Name = "Dg2Name"
         Me.Dg2Name.Size = New Size(120, 21)
@@ -1247,12 +1235,10 @@ Partial Class Form1
         Me.Dg2EN.Location = New Point(134, 52)
         Me.Dg2EN.Name = "Dg2EN"
         Me.Dg2EN.Size = New Size(90, 21)
-        Me.Dg2EN.DropDownStyle = ComboBoxStyle.DropDownList
         Me.Dg2P.Items.AddRange(New Object() {"Normally Open", "Normally Closed"})
         Me.Dg2P.Location = New Point(230, 52)
         Me.Dg2P.Name = "Dg2P"
         Me.Dg2P.Size = New Size(120, 21)
-        Me.Dg2P.DropDownStyle = ComboBoxStyle.DropDownList
         Me.Dg3Name.Location = New Point(8, 82)
         Me.Dg3Name.Name = "Dg3Name"
         Me.Dg3Name.Size = New Size(120, 21)
@@ -1260,12 +1246,10 @@ Partial Class Form1
         Me.Dg3EN.Location = New Point(134, 82)
         Me.Dg3EN.Name = "Dg3EN"
         Me.Dg3EN.Size = New Size(90, 21)
-        Me.Dg3EN.DropDownStyle = ComboBoxStyle.DropDownList
         Me.Dg3P.Items.AddRange(New Object() {"Normally Open", "Normally Closed"})
         Me.Dg3P.Location = New Point(230, 82)
         Me.Dg3P.Name = "Dg3P"
         Me.Dg3P.Size = New Size(120, 21)
-        Me.Dg3P.DropDownStyle = ComboBoxStyle.DropDownList
         Me.Dg4Name.Location = New Point(8, 112)
         Me.Dg4Name.Name = "Dg4Name"
         Me.Dg4Name.Size = New Size(120, 21)
@@ -1273,12 +1257,10 @@ Partial Class Form1
         Me.Dg4EN.Location = New Point(134, 112)
         Me.Dg4EN.Name = "Dg4EN"
         Me.Dg4EN.Size = New Size(90, 21)
-        Me.Dg4EN.DropDownStyle = ComboBoxStyle.DropDownList
         Me.Dg4P.Items.AddRange(New Object() {"Normally Open", "Normally Closed"})
         Me.Dg4P.Location = New Point(230, 112)
         Me.Dg4P.Name = "Dg4P"
         Me.Dg4P.Size = New Size(120, 21)
-        Me.Dg4P.DropDownStyle = ComboBoxStyle.DropDownList
         Me.ReadModSettings.Location = New Point(494, 290)
         Me.ReadModSettings.Name = "ReadModSettings"
         Me.ReadModSettings.Size = New Size(110, 28)

@@ -61,3 +61,55 @@ Friend Module UI
         Return f.TabControl1.TabPages.Cast(Of TabPage)().Select(Function(p) p.Text).ToArray()
     End Function
 End Module
+
+Friend Module Helpers
+    ''' <summary>Picks a port from the COM Port menu, then clicks a Connect menu item.</summary>
+    Sub Connect(f As Form1, port As String, item As ToolStripMenuItem)
+        UI.Item(f.ComMenu, port).PerformClick()
+        item.PerformClick()
+    End Sub
+
+    ''' <summary>Calls a control's protected On... method, as the control does when the user acts.</summary>
+    Function Raise(c As Control, method As String, e As EventArgs) As EventArgs
+        c.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance, Nothing, {e.GetType()}, Nothing).Invoke(c, {e})
+        Return e
+    End Function
+
+    ''' <summary>True when the box takes the key.</summary>
+    Function Takes(box As Control, key As Char) As Boolean
+        Return Not DirectCast(Raise(box, "OnKeyPress", New KeyPressEventArgs(key)), KeyPressEventArgs).Handled
+    End Function
+
+    Iterator Function All(c As Control) As IEnumerable(Of Control)
+        For Each child As Control In c.Controls
+            Yield child
+            For Each grand In All(child)
+                Yield grand
+            Next
+        Next
+    End Function
+
+    ''' <summary>
+    ''' Answers the program's dialogs as a user would: Yes (or OK) in a message box, and in a file
+    ''' dialog the given file name, then Open.
+    ''' </summary>
+    Function AnswerDialogs(Optional file As String = Nothing) As Windows.Forms.Timer
+        Dim t As New Windows.Forms.Timer With {.Interval = 200}
+        AddHandler t.Tick, Sub()
+                               For Each d In Application.OpenForms.Cast(Of Form)().Where(Function(x) Not TypeOf x Is Form1).ToList()
+                                   Dim buttons = All(d).OfType(Of Button)().ToList()
+                                   Dim name = All(d).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
+                                   If name IsNot Nothing Then name.Text = file
+                                   Dim answer = buttons.FirstOrDefault(Function(b) {"Yes", "OK", "Open"}.Contains(b.Text.Replace("&", "")))
+                                   If answer IsNot Nothing Then answer.PerformClick()
+                               Next
+                           End Sub
+        t.Start()
+        Return t
+    End Function
+
+    ''' <summary>Sets controller registers through the program's own Modbus write.</summary>
+    Sub SetRegisters(start As Integer, ParamArray values As Integer())
+        Modbus.WriteMultipleRegisters(100, start, values.Length, Modbus.IntByte(values))
+    End Sub
+End Module
