@@ -89,11 +89,15 @@ Friend Module Helpers
         Next
     End Function
 
+    ''' <summary>How many dialogs AnswerDialogs has answered.</summary>
+    Friend Answered As Integer
+
     ''' <summary>
     ''' Answers the program's dialogs as a user would: Yes (or OK) in a message box, and in a file
     ''' dialog the given file name, then Open.
     ''' </summary>
     Function AnswerDialogs(Optional file As String = Nothing) As Windows.Forms.Timer
+        Answered = 0
         Dim t As New Windows.Forms.Timer With {.Interval = 200}
         AddHandler t.Tick, Sub()
                                For Each d In Application.OpenForms.Cast(Of Form)().Where(Function(x) Not TypeOf x Is Form1).ToList()
@@ -101,7 +105,10 @@ Friend Module Helpers
                                    Dim name = All(d).OfType(Of ComboBox)().FirstOrDefault(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown)
                                    If name IsNot Nothing Then name.Text = file
                                    Dim answer = buttons.FirstOrDefault(Function(b) {"Yes", "OK", "Open"}.Contains(b.Text.Replace("&", "")))
-                                   If answer IsNot Nothing Then answer.PerformClick()
+                                   If answer IsNot Nothing Then
+                                       answer.PerformClick()
+                                       Answered += 1
+                                   End If
                                Next
                            End Sub
         t.Start()
@@ -111,5 +118,23 @@ Friend Module Helpers
     ''' <summary>Sets controller registers through the program's own Modbus write.</summary>
     Sub SetRegisters(start As Integer, ParamArray values As Integer())
         Modbus.WriteMultipleRegisters(100, start, values.Length, Modbus.IntByte(values))
+    End Sub
+End Module
+
+Friend Module SilentPorts
+    ''' <summary>Runs body with a serial port on which nothing answers.</summary>
+    Sub WithSilentPort(body As Action(Of String))
+        Dim link = "/dev/ttyUSB9"
+        Using silent = Diagnostics.Process.Start("socat", "pty,raw,echo=0,link=" & link & " EXEC:'sleep 60'")
+            For i = 1 To 50
+                If IO.File.Exists(link) Then Exit For
+                Threading.Thread.Sleep(100)
+            Next
+            Try
+                body(link)
+            Finally
+                silent.Kill()
+            End Try
+        End Using
     End Sub
 End Module
