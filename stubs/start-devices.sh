@@ -3,6 +3,7 @@
 # joins a GenPulse controller to /dev/ttyUSB0 and an ASCO 300 controller to /dev/ttyUSB1 with
 # socat. Each runs in the background until killed; the script waits for both links.
 set -e
+pkill -f "link=/dev/ttyUSB[01] " || true
 here=$(cd "$(dirname "$0")" && pwd)
 dotnet build -v q -nologo "$here/Device/Device.vbproj" -o "$here/Device/bin/out" >/dev/null
 gcc -shared -fPIC -O2 -o "$here/ptyfix.so" "$here/ptyfix.c" -ldl
