@@ -379,11 +379,11 @@ Public Module GenPulse
                     writebuffer(i) = datacompress(k)
 
                     If i = 67 Then 'expecting 68 bytes. C++ starts from 0.
+                        f1.SP1.DiscardInBuffer()
+                        f1.SP1.DiscardOutBuffer()
                         f1.SP1.Write(writebuffer, 0, 34)
                         Thread.Sleep(20)
                         f1.SP1.Write(writebuffer, 34, 34)
-                        f1.SP1.DiscardInBuffer()
-                        f1.SP1.DiscardOutBuffer()
                         ' The held-back first block is answered with byte 70, which is what the
                         ' completion check below tests.
                         While x <> 70

@@ -75,7 +75,7 @@ Module Device
     Private Sub Send(data As Byte())
         ' A real device answers after a short pause; the program empties its input buffer right
         ' after each write.
-        Thread.Sleep(15)
+        Thread.Sleep(20)
         output.Write(data, 0, data.Length)
         output.Flush()
     End Sub
