@@ -133,7 +133,7 @@ Module Device
         Dim c As Integer
         If Not NextByte(c) Then Return
         frame.Add(CByte(c))
-        Dim length As Integer = Select3(c)
+        Dim length As Integer = FrameLength(c)
         If length = 0 Then Return
         While frame.Count < length
             If Not NextByte(c) Then Return
@@ -177,7 +177,7 @@ Module Device
     End Sub
 
     ' The whole frame length for a function code, counting address and CRC; 16 is settled later.
-    Private Function Select3(code As Integer) As Integer
+    Private Function FrameLength(code As Integer) As Integer
         Select Case code
             Case 3, 6 : Return 8
             Case 16 : Return 9
