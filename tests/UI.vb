@@ -134,6 +134,8 @@ Friend Module SilentPorts
                 body(link)
             Finally
                 silent.Kill()
+                ' Killed at once, socat can't take its link away.
+                IO.File.Delete(link)
             End Try
         End Using
     End Sub

@@ -73,9 +73,7 @@ Module Device
     End Function
 
     Private Sub Send(data As Byte())
-        ' A real device answers after a short pause; the program empties its input buffer right
-        ' after each write.
-        Thread.Sleep(20)
+        ' The device answers at once; only VCCS waits (see TextCommand).
         output.Write(data, 0, data.Length)
         output.Flush()
     End Sub
@@ -113,6 +111,9 @@ Module Device
         Else
             reply = "WHAT?"
         End If
+        ' Saving to memory takes a while: the program empties its input buffer right after it
+        ' sends VCCS, and only then reads the answer.
+        If cmd = "VCCS" Then Thread.Sleep(20)
         Send(Encoding.GetEncoding(28591).GetBytes(reply & ChrW(term)))
     End Sub
 
