@@ -115,7 +115,15 @@ Partial Public Class Form1
     End Sub
 
     Private Sub UpdateToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles UpdateToolStripMenuItem.Click
+        ' A dashboard's polls would take the bootloader's answers, so they stop while the update runs.
+        Dim polling As Boolean = DataUpdate.Enabled
+        DataUpdate.Stop()
+        ScreenUpdate.Stop()
         FirmwareUpdate()
+        If polling Then
+            DataUpdate.Start()
+            ScreenUpdate.Start()
+        End If
     End Sub
 
     Private Sub dash_Click(ByVal sender As Object, ByVal e As EventArgs) Handles dash.Click

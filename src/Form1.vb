@@ -148,6 +148,11 @@ Partial Public Class Form1
         VCOZ.Text = ""
         VCWS.Text = ""
         VCOD.Text = ""
+        ' Mono keeps the selection when the text is cleared; .NET does not. With no selection,
+        ' the next read shows its answers again.
+        VCOZ.SelectedIndex = -1
+        VCWS.SelectedIndex = -1
+        VCOD.SelectedIndex = -1
     End Sub
     Private Sub SaveSettingsToolStripMenuItem_Click(sender As Object, e As EventArgs) Handles SaveSettingsToolStripMenuItem.Click
         Dim result As MsgBoxResult
@@ -256,7 +261,7 @@ Partial Public Class Form1
         inc += 1
     End Sub
     'code for VCOI - watch this in the future. this should be its own textbox
-    Private Sub VCOI_LostFocus(sender As Object, e As EventArgs)
+    Private Sub VCOI_LostFocus(sender As Object, e As EventArgs) Handles VCOI.LostFocus
         ' Val returns 0 for empty or non-numeric text, so such input becomes 1. The value is kept
         ' within 1 to 255.
         If Val(VCOI.Text) < 1 Then

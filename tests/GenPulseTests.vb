@@ -96,7 +96,7 @@ Public Class GenPulseTests
                    Assert.Equal({240, 239, 241, 60, 238, 237, 236, 59}, {f.GENAB, f.GENBC, f.GENCA, f.GENHZ, f.UTILAB, f.UTILBC, f.UTILCA, f.UTILHZ}.Select(Function(g) CInt(g.Value)))
                    Assert.Equal({12.5, 4.8, 13.2, 12, 12, 1234.5}, {f.AN1Volts, f.AN2volts, f.BattVolts, f.LoadVolts, f.EXHours, f.Hours}.Select(Function(m) Math.Round(m.Value, 1)))
                    SetRegisters(1, &HC00, 0, 2080, 2080, 2080, 500, 0, 0, 0, 550, 135)
-                   Pump(2500)
+                   Pump(4000)
                    Assert.Equal("Power Failure   Failure to Transfer   ", f.Faultbx.Text)
                    Assert.Equal("Status Clear", f.statuslb.Text)
                    Assert.Equal({208, 208, 208, 50, 0, 0, 0, 55}, {f.GENAB, f.GENBC, f.GENCA, f.GENHZ, f.UTILAB, f.UTILBC, f.UTILCA, f.UTILHZ}.Select(Function(g) CInt(g.Value)))
@@ -158,13 +158,18 @@ Public Class GenPulseTests
     End Sub
 
     <Fact>
-    Sub FirmwareGoesToTheBootloaderFromTheButtonAndTheMenu()
+    Sub FirmwareGoesToTheBootloaderFromTheButtonAndTheMenuAlsoOnTheDashboard()
         Dim file = IO.Path.GetTempFileName()
         IO.File.WriteAllText(file, Record(0) & Record(63))
         UI.Run(Sub(f)
                    Connect(f, Port, f.GenpulseOnlyMenuItem1)
                    f.ReadModSettings.PerformClick()
-                   For Each click In {Sub() f.Upgrade.PerformClick(), Sub() f.UpdateToolStripMenuItem.PerformClick()}
+                   Dim fromDashboard = Sub()
+                                           f.TabControl1.SelectTab(f.GenpulseDashTab)
+                                           Pump(1500)
+                                           f.UpdateToolStripMenuItem.PerformClick()
+                                       End Sub
+                   For Each click In {Sub() f.Upgrade.PerformClick(), Sub() f.UpdateToolStripMenuItem.PerformClick(), fromDashboard}
                        f.statusbx.Text = ""
                        Using answer = AnswerDialogs(file)
                            click()
@@ -172,6 +177,7 @@ Public Class GenPulseTests
                        Assert.Equal(3, Answered)
                        Assert.Equal("Firmware Update Complete", f.statusbx.Text)
                    Next
+                   Assert.True(f.DataUpdate.Enabled AndAlso f.ScreenUpdate.Enabled)
                End Sub)
         IO.File.Delete(file)
     End Sub

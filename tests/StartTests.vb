@@ -56,8 +56,9 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Sub ClearAllEmptiesTheModemBoxesAndLists()
+    Sub ClearAllEmptiesTheModemBoxesAndListsUntilTheNextRead()
         UI.Run(Sub(f)
+                   Connect(f, "/dev/ttyUSB0", f.WithModemToolStripMenuItem)
                    f.VCNN.Text = "x"
                    f.VCMS.Text = "y"
                    f.VCOZ.SelectedIndex = 1
@@ -65,6 +66,8 @@ Public Class FormTests
                    f.VCOD.SelectedIndex = 1
                    UI.Item(f.FileMenu, "Clear All").PerformClick()
                    Assert.All({f.VCNN.Text, f.VCMS.Text, f.VCOZ.Text, f.VCWS.Text, f.VCOD.Text}, Sub(t) Assert.Equal("", t))
+                   UI.Item(f.FileMenu, "Read Settings").PerformClick()
+                   Assert.Equal({"Genpulse", "1", "WPA2"}, {f.VCOD.Text, f.VCOZ.Text, f.VCWS.Text})
                End Sub)
     End Sub
 
@@ -113,13 +116,18 @@ Public Class FormTests
     End Sub
 
     <Fact>
-    Sub PortBoxesAreClampedTo65535()
+    Sub PortBoxesAreClampedTo65535AndTheUnitIdTo1To255()
         UI.Run(Sub(f)
                    f.VCWL.Text = "99999"
                    f.VCEL.Text = "70000"
                    Assert.Equal({"65535", "65535"}, {f.VCWL.Text, f.VCEL.Text})
                    f.VCWL.Text = "65535"
                    Assert.Equal("65535", f.VCWL.Text)
+                   For Each entry In {("abc", "1"), ("0", "1"), ("300", "255")}
+                       f.VCOI.Text = entry.Item1
+                       Raise(f.VCOI, "OnLostFocus", EventArgs.Empty)
+                       Assert.Equal(entry.Item2, f.VCOI.Text)
+                   Next
                End Sub)
     End Sub
 
