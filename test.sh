@@ -9,4 +9,5 @@ LD_PRELOAD=$PWD/stubs/ptyfix.so MONO_IOMAP=all xvfb-run -a dotnet test tests/Tes
     --blame-hang-timeout 2min --blame-hang-dump-type none 2>&1 | tee test.log
 rc=${PIPESTATUS[0]}
 sed -n 's/.*Failed: *\([0-9]*\), Passed: *\([0-9]*\), Skipped: *\([0-9]*\).*/Tests: \2 passed, \1 failed, \3 skipped/p' test.log
+grep -q 'Test Run Aborted' test.log && echo 'Tests: the run was aborted while the test named above ran'
 exit $rc
