@@ -4,9 +4,9 @@ Imports System.Reflection
 Public Module EmbeddedAssemblyResolverModule
     Public ReadOnly Property AppDomainAssemblies As Dictionary(Of String, Assembly)
         Get
-            ' Rebuilt on every access; ToDictionary throws if two loaded assemblies share a full
-            ' name.
-            Return AppDomain.CurrentDomain.GetAssemblies().ToDictionary(Function(a) a.FullName)
+            ' Rebuilt on every access. Two loaded assemblies may share a full name (one loaded from
+            ' bytes again); the first loaded stands for that name.
+            Return AppDomain.CurrentDomain.GetAssemblies().GroupBy(Function(a) a.FullName).ToDictionary(Function(g) g.Key, Function(g) g.First)
         End Get
     End Property
 

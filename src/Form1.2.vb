@@ -266,13 +266,22 @@ Partial Public Class Form1
         ' Only a disconnected form opens the port. The menu checks and baud rate above change even
         ' when already connected.
         If ConnectMenu.Text = "Connect" Then
+            ' The port opens first, so a port that fails to open leaves the form as it was. A port
+            ' left open (by a firmware update while disconnected) is closed first, as With Modem does.
+            Try
+                If SP1.IsOpen = True Then SP1.Close()
+                SP1.PortName = selectedcom
+                SP1.Open()
+            Catch ex As Exception
+                statusbx.Text = "Connection Failed"
+                statusbx.ForeColor = Color.Red
+                Exit Sub
+            End Try
             UpdateToolStripMenuItem.Enabled = True
             statusbx.Text = "Connected"
             statusbx.ForeColor = Color.Green
 
             ConnectMenu.Text = "Disconnect"
-            SP1.PortName = selectedcom
-            SP1.Open()
             LoadDefaultsToolStripMenuItem.Enabled = False
             SaveSettingsToolStripMenuItem.Enabled = False
             ReadSettingsToolStripMenuItem.Enabled = False
@@ -298,13 +307,22 @@ Partial Public Class Form1
         ' cannot change either while connected.
         LowBaud.PerformClick()
         If ConnectMenu.Text = "Connect" Then
+            ' The port opens first, so a port that fails to open leaves the form as it was. A port
+            ' left open (by a firmware update while disconnected) is closed first, as With Modem does.
+            Try
+                If SP1.IsOpen = True Then SP1.Close()
+                SP1.PortName = selectedcom
+                SP1.Open()
+            Catch ex As Exception
+                statusbx.Text = "Connection Failed"
+                statusbx.ForeColor = Color.Red
+                Exit Sub
+            End Try
             UpdateToolStripMenuItem.Enabled = True
             statusbx.Text = "Connected"
             statusbx.ForeColor = Color.Green
 
             ConnectMenu.Text = "Disconnect"
-            SP1.PortName = selectedcom
-            SP1.Open()
             BaudMenu.Enabled = False
             ComMenu.Enabled = False
             LoadDefaultsToolStripMenuItem.Enabled = False
@@ -335,7 +353,11 @@ Partial Public Class Form1
             ' A single NUL character becomes the line terminator, so ReadLine and WriteLine on SP1
             ' use byte 0 in place of a line feed.
             SP1.NewLine = System.Text.Encoding.ASCII.GetChars(New Byte() {0})
-            SP1.Open()
+            ' A port that fails to open stays closed, and the Else branch below reports it.
+            Try
+                SP1.Open()
+            Catch ex As Exception
+            End Try
             If SP1.IsOpen = True Then
                 If Not VCOD.SelectedIndex = -1 Then
                     Dim index As Integer = VCOD.SelectedIndex

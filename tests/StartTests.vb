@@ -72,6 +72,20 @@ Public Class FormTests
     End Sub
 
     <Fact>
+    Sub APortGoneBeforeConnectingSaysConnectionFailed()
+        WithSilentPort(Sub(link) UI.Run(Sub(f)
+                                            UI.Item(f.ComMenu, link).PerformClick()
+                                            IO.File.Delete(link)
+                                            For Each choice In {f.WithModemToolStripMenuItem, f.GenpulseOnlyMenuItem1, f.ASCOOnlyMenuItem1}
+                                                choice.PerformClick()
+                                                Assert.Equal({"Connection Failed", "Connect"}, {f.statusbx.Text, f.ConnectMenu.Text})
+                                                Assert.False(f.SP1.IsOpen)
+                                                Assert.Equal({"Modem Config", "Ethernet Config", "Wireless Config"}, Pages(f))
+                                            Next
+                                        End Sub))
+    End Sub
+
+    <Fact>
     Sub KeyFiltersTakeDigitsAndADotOnlyWhereAllowed()
         UI.Run(Sub(f)
                    For Each box In {f.FUnder, f.FOver, f.An1H, f.An1L, f.An2H, f.An2L}
@@ -156,6 +170,8 @@ Public Class FormTests
     <Fact>
     Sub ResolverReturnsLoadedAssembliesAndNothingForUnknownNames()
         Dim loaded = GetType(Form1).Assembly
+        ' A second copy loaded from bytes shares the full name of the first.
+        Reflection.Assembly.Load(IO.File.ReadAllBytes(loaded.Location))
         Assert.Same(loaded, ResolveAppDomainAssemblies(Nothing, New ResolveEventArgs(loaded.FullName)))
         Assert.Null(ResolveAppDomainAssemblies(Nothing, New ResolveEventArgs("Nowhere, Version=1.0.0.0")))
     End Sub
