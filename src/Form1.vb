@@ -114,6 +114,7 @@ Partial Public Class Form1
             TabControl1.TabPages.Remove(ASCODashTab)
             TabControl1.TabPages.Remove(GenpulseTab)
             TabControl1.TabPages.Remove(GenpulseDashTab)
+            TabControl1.TabPages.Remove(ModbusTab)
             TabControl1.TabPages.Add(WirelessTab)
             TabControl1.TabPages.Insert(0, ModemPage)
             ' Mono does not show a page put in at the selected index until the selection moves.
@@ -160,6 +161,8 @@ Partial Public Class Form1
         ' failure and the normal exit path.
         TabControl1.Enabled = False
         MenuStrip.Enabled = False
+        ' A menu click leaves the focus where it was, so Unit ID's range check runs here as well.
+        VCOI_LostFocus(VCOI, EventArgs.Empty)
         Modem.WriteGeneral()
         ' WriteGeneral has already run before this prompt, so answering No skips only the VCCS
         ' save to memory.
@@ -170,7 +173,8 @@ Partial Public Class Form1
             SP1.DiscardInBuffer()
             response1 = SP1.ReadChar
             ' timeout_Tick adds one to inc per tick, so the wait gives up once more than 20 ticks
-            ' of that timer have passed.
+            ' of that timer have passed. inc starts from zero, whatever an earlier wait left.
+            inc = 0
             timeout.Start()
             ' ReadChar returns a character code, and 79 is the code of 'O', so the wait ends on
             ' the first 'O' received. Each pass drops whatever else is buffered and reads one more
@@ -183,8 +187,9 @@ Partial Public Class Form1
                 Application.DoEvents()
                 statusbx.Text = "Writing To Memory"
                 statusbx.ForeColor = Color.Blue
-                ' inc is shared with writemem and is reset to zero only on this failure path.
+                ' inc is shared with writemem; the timer stops with the wait.
                 If inc > 20 Then
+                    timeout.Stop()
                     statusbx.Text = "SAVE FAILED"
                     TabControl1.Enabled = True
                     MenuStrip.Enabled = True
@@ -585,6 +590,7 @@ Partial Public Class Form1
         SP1.DiscardInBuffer()
         response1 = SP1.ReadChar
 
+        inc = 0
         timeout.Start()
         ' This is the same wait as in SaveSettingsToolStripMenuItem_Click, but the tabs and menu
         ' stay enabled while it runs.
@@ -595,6 +601,7 @@ Partial Public Class Form1
             statusbx.Text = "Writing To Memory"
             statusbx.ForeColor = Color.Blue
             If inc > 20 Then
+                timeout.Stop()
                 statusbx.Text = "SAVE FAILED"
                 statusbx.ForeColor = Color.Red
                 LabelTimer.Start()

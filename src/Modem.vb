@@ -163,10 +163,10 @@ Module Modem
     ''' <remarks></remarks>
     Public Sub WriteWireless()
 
-        ' This goes back to hex for the modem, so 161 becomes "A1". The box must hold a
-        ' decimal number. If a timeout is thrown before the end of this sub, the box is left
-        ' showing hex.
-        GenPulse.f1.VCWL.Text = Hex(GenPulse.f1.VCWL.Text)
+        ' This goes back to hex for the modem, so 161 becomes "A1". Val reads the box as a
+        ' decimal number, and an empty or non-numeric box counts as 0. If a timeout is thrown
+        ' before the end of this sub, the box is left showing hex.
+        GenPulse.f1.VCWL.Text = Hex(Val(GenPulse.f1.VCWL.Text))
 
         For Each gp In (From t In GenPulse.f1.TabControl1.TabPages("WirelessTab").Controls.OfType(Of GroupBox)()
                         Order By t.Tag)

@@ -39,6 +39,15 @@ Public Class ModemTests
                    Clear(f)
                    UI.Item(f.FileMenu, "Read Settings").PerformClick()
                    Assert.Equal({"Pump House", "65", "200", "502", "WEP", "57600"}, {f.VCNN.Text, f.VCOI.Text, f.VCWL.Text, f.VCEL.Text, f.VCWS.Text, f.VCB3.Text})
+                   ' Saved from the menu with Unit ID and the wireless port left empty.
+                   f.VCOI.Text = ""
+                   f.VCWL.Text = ""
+                   Using answer = AnswerDialogs()
+                       UI.Item(f.FileMenu, "Save Settings").PerformClick()
+                   End Using
+                   Assert.Equal("Save Complete", f.statusbx.Text)
+                   UI.Item(f.FileMenu, "Read Settings").PerformClick()
+                   Assert.Equal({"1", "0"}, {f.VCOI.Text, f.VCWL.Text})
                    UI.Item(f.FileMenu, "Load Defaults").PerformClick()
                End Sub)
     End Sub
