@@ -31,12 +31,11 @@ Public Module GenPulse
         f1.statusbx.Text = "Reading MODBUS"
         f1.statusbx.ForeColor = Color.Blue
         f1.LabelTimer.Start()
-        ' Opening happens outside the Try, so a port that fails to open is not reported by the
-        ' message below.
-        If f1.SP1.IsOpen = False Then
-            f1.SP1.Open()
-        End If
         Try
+            ' A port that fails to open is reported by the message below as well.
+            If f1.SP1.IsOpen = False Then
+                f1.SP1.Open()
+            End If
             f1.SP1.DiscardInBuffer()
             f1.SP1.DiscardOutBuffer()
             Thread.Sleep(50)
@@ -125,23 +124,30 @@ Public Module GenPulse
         f1.packbits1()
         Modbus.modwrite(0) = f1.packedbits1
         Modbus.modwrite(1) = f1.packedbits2
-        Modbus.modwrite(2) = f1.PF.Text
-        Modbus.modwrite(3) = f1.EF.Text
-        Modbus.modwrite(4) = f1.ET.Text
-        Modbus.modwrite(5) = f1.MH.Text
-        Modbus.modwrite(6) = f1.AB.Text
-        ' Scaling by 10 mirrors the division on read, so 12.5 is sent as 125.
-        Modbus.modwrite(7) = f1.An1H.Text * 10
-        Modbus.modwrite(8) = f1.An1L.Text * 10
-        Modbus.modwrite(9) = f1.An2H.Text * 10
-        Modbus.modwrite(10) = f1.An2L.Text * 10
-        ' Voltage limits are rounded to whole numbers before scaling, so 240.4 is sent as 2400.
-        Modbus.modwrite(11) = CInt(f1.GVOver.Text) * 10
-        Modbus.modwrite(12) = CInt(f1.GVUnder.Text) * 10
-        Modbus.modwrite(13) = CInt(f1.UVOver.Text) * 10
-        Modbus.modwrite(14) = CInt(f1.UVUnder.Text) * 10
-        Modbus.modwrite(15) = f1.FUnder.Text * 10
-        Modbus.modwrite(16) = f1.FOver.Text * 10
+        Try
+            Modbus.modwrite(2) = f1.PF.Text
+            Modbus.modwrite(3) = f1.EF.Text
+            Modbus.modwrite(4) = f1.ET.Text
+            Modbus.modwrite(5) = f1.MH.Text
+            Modbus.modwrite(6) = f1.AB.Text
+            ' Scaling by 10 mirrors the division on read, so 12.5 is sent as 125.
+            Modbus.modwrite(7) = f1.An1H.Text * 10
+            Modbus.modwrite(8) = f1.An1L.Text * 10
+            Modbus.modwrite(9) = f1.An2H.Text * 10
+            Modbus.modwrite(10) = f1.An2L.Text * 10
+            ' Voltage limits are rounded to whole numbers before scaling, so 240.4 is sent as 2400.
+            Modbus.modwrite(11) = CInt(f1.GVOver.Text) * 10
+            Modbus.modwrite(12) = CInt(f1.GVUnder.Text) * 10
+            Modbus.modwrite(13) = CInt(f1.UVOver.Text) * 10
+            Modbus.modwrite(14) = CInt(f1.UVUnder.Text) * 10
+            Modbus.modwrite(15) = f1.FUnder.Text * 10
+            Modbus.modwrite(16) = f1.FOver.Text * 10
+        Catch ex As InvalidCastException
+            ' An empty or non-numeric box stops the save before anything is written.
+            f1.statusbx.Text = "Write Failed"
+            f1.statusbx.ForeColor = Color.Red
+            Exit Sub
+        End Try
 
 
         f1.SP1.DiscardInBuffer()
@@ -219,11 +225,6 @@ Public Module GenPulse
         If (Modbus.modread(1) And (2 ^ 2)) >> 2 Then faults = faults & "Digital 2   "
         If (Modbus.modread(1) And (2 ^ 1)) >> 1 Then faults = faults & "Digital 3   "
         If (Modbus.modread(1) And (2 ^ 0)) Then faults = faults & "Digital 4   "
-        ' A word of 1 (only the Digital 4 bit) is reported as no faults, the same as 0, replacing
-        ' the text built above.
-        If Modbus.modread(1) = 1 Then
-            faults = "No Faults"
-        End If
         If Modbus.modread(1) = 0 Then
             faults = "No Faults"
         End If
@@ -250,10 +251,6 @@ Public Module GenPulse
         If (Modbus.modread(2) And (2 ^ 2)) >> 2 Then status = status & "Digital 2   "
         If (Modbus.modread(2) And (2 ^ 1)) >> 1 Then status = status & "Digital 3   "
         If (Modbus.modread(2) And (2 ^ 0)) Then status = status & "Digital 4   "
-        ' As with faults, a word with only the Digital 4 bit counts as clear.
-        If Modbus.modread(2) = 1 Then
-            status = "Status Clear"
-        End If
         If Modbus.modread(2) = 0 Then
             status = "Status Clear"
         End If
@@ -285,6 +282,10 @@ Public Module GenPulse
             End If
 
             Try
+                ' The port opens before anything is sent to it.
+                If f1.SP1.IsOpen = False Then
+                    f1.SP1.Open()
+                End If
                 ' After a failed attempt failattempt is 1, so a retry skips the prompt, bootloader
                 ' entry, file parse and handshake, and resends the data parsed last time.
                 If failattempt <> 1 Then
@@ -305,9 +306,6 @@ Public Module GenPulse
                     updatebytes = File.ReadAllBytes(updatefile)
                     ParseFile()
 
-                    If f1.SP1.IsOpen = False Then
-                        f1.SP1.Open()
-                    End If
                     f1.SP1.DiscardInBuffer()
                     f1.SP1.DiscardOutBuffer()
                     Thread.Sleep(500)
@@ -372,6 +370,9 @@ Public Module GenPulse
 
                     counter2 = 0
                 Next y
+                ' The held-back block fills the buffer from index 0. Bytes left over from a last
+                ' record shorter than a block, such as the end-of-file record, are not sent.
+                i = 0
                 k = 0
 
 

@@ -113,9 +113,9 @@ Public Module Modbus
                 Modbus.GoodData2 = True
                 j = 0
                 'Copy data into a new data array
-                Dim data3(data2.Length - 5) As Byte
+                Dim data3(numregisters * 2 - 1) As Byte
                 ' Skip address, function code and byte count, since register data starts at byte
-                ' 3.
+                ' 3; the CRC after the data is left out.
                 Array.Copy(data2, 3, data3, 0, data3.Length)
                 'Resize modread Then populate with received data
                 If numregisters > 1 Then
@@ -336,9 +336,7 @@ Public Module Modbus
     'This code handles reception of a buffer.
     Public Sub AwaitModbusResponse()
 
-        ' Anything already in the input buffer is dropped, so only bytes arriving after this call
-        ' are examined.
-        GenPulse.f1.SP1.DiscardInBuffer()
+        ' The reply may already have arrived while the caller slept, so the input buffer is kept.
 
         'execution variable
         Dim j As Integer
@@ -352,13 +350,13 @@ Public Module Modbus
         End While
 
         'Read in data from the serial port if enough bytes have been collected
-        If GenPulse.f1.SP1.BytesToRead > 7 Then
+        If GenPulse.f1.SP1.BytesToRead > 4 Then
             ' A reply to function 6 or 16 is exactly 8 bytes: address, function code, two 16-bit
-            ' words and the CRC.
+            ' words and the CRC. An exception reply is 5 bytes, so it is read once the wait ends.
             GenPulse.f1.SP1.Read(BufferLen, 0, 8)
 
             ' Exception replies set the high bit (&H90, &H86) and are reported as failures. If
-            ' fewer than 8 bytes arrive, nothing is reported.
+            ' fewer than 5 bytes arrive, nothing is reported.
             If BufferLen(1) <> &H10 And BufferLen(1) <> &H6 Then
                 GenPulse.f1.statusbx.Text = "Write Failed"
                 GenPulse.f1.statusbx.ForeColor = Color.Red

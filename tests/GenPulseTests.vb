@@ -33,19 +33,29 @@ Public Class GenPulseTests
                                  f.genscale, f.utilscale, f.an1off, f.an1scale, f.an2off, f.an2scale, f.VCCY}.Select(Function(c) c.Text))
                    Assert.Equal(f.inputlabels.Take(6), {f.An1Name, f.An2Name, f.Dg1Name, f.Dg2Name, f.Dg3Name, f.Dg4Name}.Select(Function(c) c.Text))
                    Assert.True(f.SaveModSettings.Enabled AndAlso f.Upgrade.Enabled)
+                   Assert.Equal(24, Modbus.modread.Length)
                End Sub)
     End Sub
 
     <Fact>
-    Sub ReadWithNoControllerAnsweringSaysSoAndDisablesSave()
+    Sub ReadWithNoControllerAnsweringOrThePortGoneSaysSoAndDisablesSave()
         WithSilentPort(Sub(link) UI.Run(Sub(f)
                                             Connect(f, link, f.GenpulseOnlyMenuItem1)
-                                            f.SaveModSettings.Enabled = True
-                                            Using answer = AnswerDialogs()
-                                                f.ReadModSettings.PerformClick()
-                                            End Using
-                                            Assert.Equal(1, Answered)
-                                            Assert.False(f.SaveModSettings.Enabled OrElse f.dash.Enabled)
+                                            Dim read = Sub()
+                                                           f.SaveModSettings.Enabled = True
+                                                           Using answer = AnswerDialogs()
+                                                               f.ReadModSettings.PerformClick()
+                                                           End Using
+                                                           Assert.Equal(1, Answered)
+                                                           Assert.False(f.SaveModSettings.Enabled OrElse f.dash.Enabled)
+                                                       End Sub
+                                            read()
+                                            ' Disconnected, with the port unplugged, the GenPulse page of the device list reads.
+                                            f.ConnectMenu.PerformClick()
+                                            IO.File.Delete(link)
+                                            f.VCOD.SelectedIndex = 1
+                                            f.TabControl1.SelectTab(f.GenpulseTab)
+                                            read()
                                         End Sub))
     End Sub
 
@@ -75,6 +85,14 @@ Public Class GenPulseTests
                    Assert.Equal({"21", "7.5", "255", "61", "Door"}, {f.PF.Text, f.An2H.Text, f.GVOver.Text, f.FOver.Text, f.Dg3Name.Text})
                    f.SP1.WriteLine("VCA5?")
                    Assert.Equal("Door", f.SP1.ReadLine())
+                   ' An empty box stops the save, and nothing is written.
+                   Dim ef = f.EF.Text
+                   f.PF.Text = ""
+                   f.EF.Text = ef & "1"
+                   f.SaveModSettings.PerformClick()
+                   Assert.Equal("Write Failed", f.statusbx.Text)
+                   f.ReadModSettings.PerformClick()
+                   Assert.Equal({"21", ef}, {f.PF.Text, f.EF.Text})
                End Sub)
     End Sub
 
@@ -126,10 +144,11 @@ Public Class GenPulseTests
     Sub FaultLedResetsTheFaults()
         UI.Run(Sub(f)
                    Connect(f, Port, f.GenpulseOnlyMenuItem1)
-                   SetRegisters(1, &H8000)
+                   SetRegisters(1, 1, 1)
                    f.TabControl1.SelectTab(f.GenpulseDashTab)
                    Pump(1500)
-                   Assert.Equal("Generator Volts AC   ", f.Faultbx.Text)
+                   Assert.Equal({"Digital 4   ", "Digital 4   "}, {f.Faultbx.Text, f.statuslb.Text})
+                   Assert.Equal(Color.Red, f.Fault.LedColor)
                    Raise(f.Fault, "OnClick", EventArgs.Empty)
                    Pump(1500)
                    Assert.Equal("No Faults", f.Faultbx.Text)
@@ -158,9 +177,10 @@ Public Class GenPulseTests
     End Sub
 
     <Fact>
-    Sub FirmwareGoesToTheBootloaderFromTheButtonAndTheMenuAlsoOnTheDashboard()
+    Sub FirmwareGoesToTheBootloaderFromTheButtonAndTheMenuAlsoOnTheDashboardAndDisconnected()
         Dim file = IO.Path.GetTempFileName()
-        IO.File.WriteAllText(file, Record(0) & Record(63))
+        ' A hex file ends in its end-of-file record.
+        IO.File.WriteAllText(file, Record(0) & Record(63) & ":00000001FF")
         UI.Run(Sub(f)
                    Connect(f, Port, f.GenpulseOnlyMenuItem1)
                    f.ReadModSettings.PerformClick()
@@ -168,8 +188,13 @@ Public Class GenPulseTests
                                            f.TabControl1.SelectTab(f.GenpulseDashTab)
                                            Pump(1500)
                                            f.UpdateToolStripMenuItem.PerformClick()
+                                           Assert.True(f.DataUpdate.Enabled AndAlso f.ScreenUpdate.Enabled)
                                        End Sub
-                   For Each click In {Sub() f.Upgrade.PerformClick(), Sub() f.UpdateToolStripMenuItem.PerformClick(), fromDashboard}
+                   Dim disconnected = Sub()
+                                          f.ConnectMenu.PerformClick()
+                                          f.UpdateToolStripMenuItem.PerformClick()
+                                      End Sub
+                   For Each click In {Sub() f.Upgrade.PerformClick(), Sub() f.UpdateToolStripMenuItem.PerformClick(), fromDashboard, disconnected}
                        f.statusbx.Text = ""
                        Using answer = AnswerDialogs(file)
                            click()
@@ -177,7 +202,9 @@ Public Class GenPulseTests
                        Assert.Equal(3, Answered)
                        Assert.Equal("Firmware Update Complete", f.statusbx.Text)
                    Next
-                   Assert.True(f.DataUpdate.Enabled AndAlso f.ScreenUpdate.Enabled)
+                   ' The update opened the port; connecting again takes it over.
+                   f.GenpulseOnlyMenuItem1.PerformClick()
+                   Assert.Equal({"Connected", "Disconnect"}, {f.statusbx.Text, f.ConnectMenu.Text})
                End Sub)
         IO.File.Delete(file)
     End Sub

@@ -195,7 +195,7 @@ Module Device
     End Sub
 
     ' Sends 'C' until it hears 'K', then 'S'; takes 68-byte blocks, answering 'K', and 'F' for the
-    ' block whose first record has address 0, after which it leaves the bootloader.
+    ' block whose first record is the data record at address 0, after which it leaves the bootloader.
     Private Sub Bootloader()
         Dim c As Integer
         Do
@@ -209,7 +209,7 @@ Module Device
                 If Not input.TryTake(c, 5000) Then Return
                 block(i) = CByte(c)
             Next
-            If block(1) = 0 AndAlso block(2) = 0 Then
+            If block(1) = 0 AndAlso block(2) = 0 AndAlso block(3) = 0 Then
                 Send({AscW("F"c)})
                 Return
             End If
