@@ -115,9 +115,9 @@ Module ASCO300
 
                 End If
 
-                ' A gap under 10 is closed in one step, so small differences don't wait for a
-                ' 100-unit step.
-                If Math.Abs(meterx.Value - meterval(meterx.Tag)) < 10 Then meterx.Value = meterval(meterx.Tag)
+                ' A gap under 100 is closed in one step, so a meter within one step of its target
+                ' lands on it instead of stepping past and back.
+                If Math.Abs(meterx.Value - meterval(meterx.Tag)) < 100 Then meterx.Value = meterval(meterx.Tag)
 
             Next
         Next
@@ -311,7 +311,7 @@ Module ASCO300
                     If f1.ASUTILPICK.Text >= 431 And f1.ASUTILPICK.Text <= 433 Then f1.ASUTILPICK.ForeColor = Color.PaleGreen Else f1.ASUTILPICK.ForeColor = Color.White
                     If f1.ASFREQPICK.Text >= 47 And f1.ASFREQPICK.Text <= 49 Then f1.ASFREQPICK.ForeColor = Color.PaleGreen Else f1.ASFREQPICK.ForeColor = Color.White
                     If f1.ASGENDROP.Text >= 359 And f1.ASGENDROP.Text <= 361 Then f1.ASGENDROP.ForeColor = Color.PaleGreen Else f1.ASGENDROP.ForeColor = Color.White
-                    If f1.ASUTILDROP.Text >= 335 And f1.ASUTILDROP.Text <= 335 Then f1.ASUTILDROP.ForeColor = Color.PaleGreen Else f1.ASUTILDROP.ForeColor = Color.White
+                    If f1.ASUTILDROP.Text >= 334 And f1.ASUTILDROP.Text <= 336 Then f1.ASUTILDROP.ForeColor = Color.PaleGreen Else f1.ASUTILDROP.ForeColor = Color.White
                     If f1.ASFREQDROP.Text >= 44 And f1.ASFREQDROP.Text <= 46 Then f1.ASFREQDROP.ForeColor = Color.PaleGreen Else f1.ASFREQDROP.ForeColor = Color.White
                 ElseIf f1.ASMCPORT1.Text = 255 And f1.ASMCPORT2.Text = 255 And f1.ASMCPORT3.Text = 254 Then
                     If f1.ASGENPICK.Text >= 413 And f1.ASGENPICK.Text <= 415 Then f1.ASGENPICK.ForeColor = Color.PaleGreen Else f1.ASGENPICK.ForeColor = Color.White
