@@ -459,9 +459,10 @@ Public Module GenPulse
         Dim k As Integer
         Dim byte2 As Integer
         Dim headercount As Integer
-        ' Colons are dropped and counted; every other byte stays in the stream to be converted.
+        ' Colons and line ends are dropped and counted; every other byte stays in the stream to be
+        ' converted.
         For i = 0 To removalbytes.Length - 1
-            If updatebytes(i) <> &H3A Then
+            If updatebytes(i) <> &H3A And updatebytes(i) <> &HA And updatebytes(i) <> &HD Then
                 removalbytes(k) = updatebytes(i)
                 k = k + 1
             Else
@@ -491,8 +492,9 @@ Public Module GenPulse
             byte2 = byte2 + 1
         Next j
 
-        ' Trims the buffer by half the colon count (CInt rounds halves to even) plus one more
-        ' entry, so only converted bytes remain.
+        ' Trims the buffer by half the dropped count (CInt rounds halves to even) plus one more
+        ' entry, so the converted bytes remain; the rounding can leave one entry more or fewer at
+        ' the end, which falls in a last short record.
         ReDim datacompress2(datacompress.Length - CInt(headercount / 2) - 2)
         Array.Copy(datacompress, datacompress2, datacompress2.Length)
         ReDim datacompress(datacompress2.Length - 1)

@@ -179,8 +179,8 @@ Public Class GenPulseTests
     <Fact>
     Sub FirmwareGoesToTheBootloaderFromTheButtonAndTheMenuAlsoOnTheDashboardAndDisconnected()
         Dim file = IO.Path.GetTempFileName()
-        ' A hex file ends in its end-of-file record.
-        IO.File.WriteAllText(file, Record(0) & Record(63) & ":00000001FF")
+        ' A hex file ends in its end-of-file record and a line end.
+        IO.File.WriteAllText(file, Record(0) & Record(63) & ":00000001FF" & vbCrLf)
         UI.Run(Sub(f)
                    Connect(f, Port, f.GenpulseOnlyMenuItem1)
                    f.ReadModSettings.PerformClick()
