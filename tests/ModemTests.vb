@@ -90,11 +90,20 @@ Public Class ModemTests
     End Sub
 
     <Fact>
-    Sub APortWithNothingAnsweringEndsInCommTimeout()
+    Sub APortWithNothingAnsweringEndsInCommTimeoutAndSaveFailed()
         WithSilentPort(Sub(link) UI.Run(Sub(f)
                                             Connect(f, link, f.WithModemToolStripMenuItem)
                                             Assert.Equal("Comm Timeout", f.statusbx.Text)
                                             Assert.Equal(Color.Red, f.statusbx.ForeColor)
+                                            ' Filled in by hand and saved, the unanswered save to memory fails and the form comes back.
+                                            For Each c In {f.VCB1, f.VCB2, f.VCB3, f.VCB4, f.VCBC}
+                                                c.SelectedIndex = 0
+                                            Next
+                                            Using answer = AnswerDialogs()
+                                                UI.Item(f.FileMenu, "Save Settings").PerformClick()
+                                            End Using
+                                            Assert.Equal("SAVE FAILED", f.statusbx.Text)
+                                            Assert.True(f.TabControl1.Enabled AndAlso f.MenuStrip.Enabled)
                                         End Sub))
     End Sub
 End Class
