@@ -282,10 +282,16 @@ Public Module GenPulse
             End If
 
             Try
-                ' The port opens before anything is sent to it.
-                If f1.SP1.IsOpen = False Then
-                    f1.SP1.Open()
-                End If
+                ' The port opens before anything is sent to it; one that is gone ends the update.
+                Try
+                    If f1.SP1.IsOpen = False Then
+                        f1.SP1.Open()
+                    End If
+                Catch ex As IOException
+                    f1.statusbx.Text = "Firmware Update Failed"
+                    f1.statusbx.ForeColor = Color.Red
+                    Exit Sub
+                End Try
                 ' After a failed attempt failattempt is 1, so a retry skips the prompt, bootloader
                 ' entry, file parse and handshake, and resends the data parsed last time.
                 If failattempt <> 1 Then

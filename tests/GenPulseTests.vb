@@ -50,12 +50,20 @@ Public Class GenPulseTests
                                                            Assert.False(f.SaveModSettings.Enabled OrElse f.dash.Enabled)
                                                        End Sub
                                             read()
-                                            ' Disconnected, with the port unplugged, the GenPulse page of the device list reads.
+                                            ' Disconnected, with the port unplugged, the GenPulse page of the device list reads and says so.
                                             f.ConnectMenu.PerformClick()
                                             IO.File.Delete(link)
                                             f.VCOD.SelectedIndex = 1
                                             f.TabControl1.SelectTab(f.GenpulseTab)
                                             read()
+                                            ' So does a firmware update.
+                                            Dim file = IO.Path.GetTempFileName()
+                                            Using answer = AnswerDialogs(file)
+                                                f.UpdateToolStripMenuItem.PerformClick()
+                                            End Using
+                                            IO.File.Delete(file)
+                                            Assert.Equal(2, Answered)
+                                            Assert.Equal("Firmware Update Failed", f.statusbx.Text)
                                         End Sub))
     End Sub
 
