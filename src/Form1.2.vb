@@ -267,7 +267,8 @@ Partial Public Class Form1
         ' when already connected.
         If ConnectMenu.Text = "Connect" Then
             ' The port opens first, so a port that fails to open leaves the form as it was. A port
-            ' left open (by a firmware update while disconnected) is closed first, as With Modem does.
+            ' left open by a firmware update while disconnected is closed first, as With Modem
+            ' does.
             Try
                 If SP1.IsOpen = True Then SP1.Close()
                 SP1.PortName = selectedcom
@@ -308,7 +309,8 @@ Partial Public Class Form1
         LowBaud.PerformClick()
         If ConnectMenu.Text = "Connect" Then
             ' The port opens first, so a port that fails to open leaves the form as it was. A port
-            ' left open (by a firmware update while disconnected) is closed first, as With Modem does.
+            ' left open by a firmware update while disconnected is closed first, as With Modem
+            ' does.
             Try
                 If SP1.IsOpen = True Then SP1.Close()
                 SP1.PortName = selectedcom
