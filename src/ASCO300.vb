@@ -202,8 +202,8 @@ Module ASCO300
     ''' <summary>
     ''' Zero means the normal source is active and shows green; any other value shows gray.
     ''' </summary>
-    Function ASCONSTAT(ASFAULT As Integer) As System.Drawing.Color
-        If ASFAULT = 0 Then
+    Function ASCONSTAT(ASSTAT As Integer) As System.Drawing.Color
+        If ASSTAT = 0 Then
             Return Color.Green
         Else
             Return Color.Gray
@@ -212,8 +212,8 @@ Module ASCO300
     ''' <summary>
     ''' Zero shows orange for the emergency source; any other value shows gray.
     ''' </summary>
-    Function ASCOESTAT(ASFAULT As Integer) As System.Drawing.Color
-        If ASFAULT = 0 Then
+    Function ASCOESTAT(ASSTAT As Integer) As System.Drawing.Color
+        If ASSTAT = 0 Then
             Return Color.Orange
         Else
             Return Color.Gray

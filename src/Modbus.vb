@@ -158,10 +158,10 @@ Public Module Modbus
     'This code performs a Write Multiple Registers (function code 16) and writes an array of byte values
     Public Sub WriteMultipleRegisters(ByVal slaveaddress As Byte, ByVal startaddress As UInt16, ByVal numregisters As UInt16, ByVal values() As Byte)
         'Variables
-        Dim bytevalues As UInt16
+        Dim registercount As UInt16
         ' The register count comes from the byte count: 6 value bytes give 3 registers. CByte on
         ' the byte count below throws OverflowException above 255 bytes.
-        bytevalues = values.Length / 2
+        registercount = values.Length / 2
         'Length of message: header, data and CRC
         Dim data(8 + values.Count) As Byte
         '0. Modbus Address
@@ -173,9 +173,9 @@ Public Module Modbus
         '3. Data Start Address Low Byte
         data(3) = CByte(startaddress Mod 256)
         '4. Number of Points High Byte
-        data(4) = CByte(bytevalues \ 256)
+        data(4) = CByte(registercount \ 256)
         '5. Number of Points Low Byte
-        data(5) = CByte(bytevalues Mod 256)
+        data(5) = CByte(registercount Mod 256)
         '6. Byte Count
         data(6) = CByte(values.Length)
         'Copy Data into Message 
@@ -342,7 +342,7 @@ Public Module Modbus
         Dim j As Integer
 
         'Read in buffer
-        Dim BufferLen(7) As Byte
+        Dim buffer(7) As Byte
 
         'Wait for the response. This allows the slave device time to respond and transmit the message.
         While GenPulse.f1.SP1.BytesToRead < 8 And j < 100000
@@ -353,11 +353,11 @@ Public Module Modbus
         If GenPulse.f1.SP1.BytesToRead > 4 Then
             ' A reply to function 6 or 16 is exactly 8 bytes: address, function code, two 16-bit
             ' words and the CRC. An exception reply is 5 bytes, so it is read once the wait ends.
-            GenPulse.f1.SP1.Read(BufferLen, 0, 8)
+            GenPulse.f1.SP1.Read(buffer, 0, 8)
 
             ' Exception replies set the high bit (&H90, &H86) and are reported as failures. If
             ' fewer than 5 bytes arrive, nothing is reported.
-            If BufferLen(1) <> &H10 And BufferLen(1) <> &H6 Then
+            If buffer(1) <> &H10 And buffer(1) <> &H6 Then
                 GenPulse.f1.statusbx.Text = "Write Failed"
                 GenPulse.f1.statusbx.ForeColor = Color.Red
                 GenPulse.f1.LabelTimer.Start()

@@ -48,14 +48,14 @@ Module Modem
             'Set Vicon module selection
             .SP1.DiscardInBuffer()
             .SP1.WriteLine("VCB4?")
-            Dim modeltype As String = .SP1.ReadLine()
+            Dim baudrate As String = .SP1.ReadLine()
             ' An empty, missing or "OK" reply carries no value, so "Unknown" is added as an
             ' item and selected. Each such read adds another "Unknown" entry.
-            If modeltype = "" Or modeltype = Nothing Or modeltype = "OK" Then
-                modeltype = "Unknown"
+            If baudrate = "" Or baudrate = Nothing Or baudrate = "OK" Then
+                baudrate = "Unknown"
                 .VCB4.Items.Add("Unknown")
             End If
-            .VCB4.SelectedItem = modeltype
+            .VCB4.SelectedItem = baudrate
 
             'Set DHCP mode
             If .VCWI.Text = "0.0.0.0" Or .VCWI.Text = "0" Or .VCWI.Text = Nothing Then
@@ -99,12 +99,12 @@ Module Modem
             'Set Vicon module selection
             .SP1.DiscardInBuffer()
             .SP1.WriteLine("VCB3?")
-            Dim modeltype As String = .SP1.ReadLine()
-            If modeltype = "" Or modeltype = Nothing Or modeltype = "OK" Then
-                modeltype = "Unknown"
+            Dim baudrate As String = .SP1.ReadLine()
+            If baudrate = "" Or baudrate = Nothing Or baudrate = "OK" Then
+                baudrate = "Unknown"
                 .VCB3.Items.Add("Unknown")
             End If
-            .VCB3.SelectedItem = modeltype
+            .VCB3.SelectedItem = baudrate
 
             'Set DHCP mode
             If .VCEI.Text = "0.0.0.0" Or .VCEI.Text = "0" Or .VCEI.Text = Nothing Then
@@ -127,31 +127,31 @@ Module Modem
 
             .SP1.DiscardInBuffer()
             .SP1.WriteLine("VCB1?")
-            Dim modeltype As String = .SP1.ReadLine()
-            If modeltype = "" Or modeltype = Nothing Or modeltype = "OK" Then
-                modeltype = "Unknown"
+            Dim baudrate As String = .SP1.ReadLine()
+            If baudrate = "" Or baudrate = Nothing Or baudrate = "OK" Then
+                baudrate = "Unknown"
                 .VCB1.Items.Add("Unknown")
             End If
-            .VCB1.SelectedItem = modeltype
+            .VCB1.SelectedItem = baudrate
 
 
             .SP1.DiscardInBuffer()
             .SP1.WriteLine("VCB2?")
-            modeltype = .SP1.ReadLine()
-            If modeltype = "" Or modeltype = Nothing Or modeltype = "OK" Then
-                modeltype = "Unknown"
+            baudrate = .SP1.ReadLine()
+            If baudrate = "" Or baudrate = Nothing Or baudrate = "OK" Then
+                baudrate = "Unknown"
                 .VCB2.Items.Add("Unknown")
             End If
-            .VCB2.SelectedItem = modeltype
+            .VCB2.SelectedItem = baudrate
 
             .SP1.DiscardInBuffer()
             .SP1.WriteLine("VCBC?")
-            modeltype = .SP1.ReadLine()
-            If modeltype = "" Or modeltype = Nothing Or modeltype = "OK" Then
-                modeltype = "Unknown"
+            baudrate = .SP1.ReadLine()
+            If baudrate = "" Or baudrate = Nothing Or baudrate = "OK" Then
+                baudrate = "Unknown"
                 .VCBC.Items.Add("Unknown")
             End If
-            .VCBC.SelectedItem = modeltype
+            .VCBC.SelectedItem = baudrate
 
 
         End With
