@@ -31,13 +31,13 @@ Partial Public Class Form1
         If relay2 = 1 Then relay2 = 0 Else relay2 = 1
         If relay1 = 1 Then
             If relay2 = 1 Then
-                WriteSingleRegister(100, 2, 192)
+                WriteSingleRegister(100, 2, Lbit8 Or Lbit7)
             Else
-                WriteSingleRegister(100, 2, 128)
+                WriteSingleRegister(100, 2, Lbit8)
             End If
         Else
             If relay2 = 1 Then
-                WriteSingleRegister(100, 2, 64)
+                WriteSingleRegister(100, 2, Lbit7)
             Else
                 WriteSingleRegister(100, 2, 0)
             End If
@@ -51,13 +51,13 @@ Partial Public Class Form1
         If relay1 = 1 Then relay1 = 0 Else relay1 = 1
         If relay1 = 1 Then
             If relay2 = 1 Then
-                WriteSingleRegister(100, 2, 192)
+                WriteSingleRegister(100, 2, Lbit8 Or Lbit7)
             Else
-                WriteSingleRegister(100, 2, 128)
+                WriteSingleRegister(100, 2, Lbit8)
             End If
         Else
             If relay2 = 1 Then
-                WriteSingleRegister(100, 2, 64)
+                WriteSingleRegister(100, 2, Lbit7)
             Else
                 WriteSingleRegister(100, 2, 0)
             End If

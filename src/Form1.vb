@@ -560,16 +560,16 @@ Partial Public Class Form1
         ' Index 1 of each polarity list sets one of the top four bits, from Dg4 at bit 12 up to
         ' Dg1 at bit 15. With Dg1P and Dg3P at 1 and no boxes checked, the word is &HA000.
         If Dg4P.SelectedIndex = 1 Then
-            packedbits2 = packedbits2 + &H1000
+            packedbits2 = packedbits2 + Hbit5
         End If
         If Dg3P.SelectedIndex = 1 Then
-            packedbits2 = packedbits2 + &H2000
+            packedbits2 = packedbits2 + Hbit6
         End If
         If Dg2P.SelectedIndex = 1 Then
-            packedbits2 = packedbits2 + &H4000
+            packedbits2 = packedbits2 + Hbit7
         End If
         If Dg1P.SelectedIndex = 1 Then
-            packedbits2 = packedbits2 + &H8000
+            packedbits2 = packedbits2 + Hbit8
         End If
     End Sub
     ''' <summary>

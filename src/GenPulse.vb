@@ -275,8 +275,7 @@ Public Module GenPulse
         If File.Exists(updatefile) Then
             Dim response As Integer
             Dim response2 As Integer
-            ' Style 4 is Yes/No.
-            response = MsgBox("Are you sure you want update the device?", 4)
+            response = MsgBox("Are you sure you want update the device?", vbYesNo)
             If response = vbNo Then
                 Exit Sub
             End If
@@ -295,7 +294,7 @@ Public Module GenPulse
                 ' After a failed attempt failattempt is 1, so a retry skips the prompt, bootloader
                 ' entry, file parse and handshake, and resends the data parsed last time.
                 If failattempt <> 1 Then
-                    response2 = MsgBox("Enter bootloader mode?" & vbCrLf & "Press NO if you have already entered bootloader mode manually.", 4)
+                    response2 = MsgBox("Enter bootloader mode?" & vbCrLf & "Press NO if you have already entered bootloader mode manually.", vbYesNo)
                     If response2 = vbYes Then
                         Thread.Sleep(500)
                         f1.SP1.Write(bootmode, 0, 6)
