@@ -581,11 +581,11 @@ Partial Public Class Form1
         packedbits1 = 0
         ' Every list needs a selection. Index -1 makes the total negative, and the assignment to
         ' UShort then throws. Dg indices above 3 would spill into the next field.
-        packedbits1 = packedbits1 + (Dg1EN.SelectedIndex << &HE)
-        packedbits1 = packedbits1 + (Dg2EN.SelectedIndex << &HC)
-        packedbits1 = packedbits1 + (Dg3EN.SelectedIndex << &HA)
-        packedbits1 = packedbits1 + (Dg4EN.SelectedIndex << &H8)
-        packedbits1 = packedbits1 + (An1EN.SelectedIndex << &H4)
+        packedbits1 = packedbits1 + (Dg1EN.SelectedIndex << 14)
+        packedbits1 = packedbits1 + (Dg2EN.SelectedIndex << 12)
+        packedbits1 = packedbits1 + (Dg3EN.SelectedIndex << 10)
+        packedbits1 = packedbits1 + (Dg4EN.SelectedIndex << 8)
+        packedbits1 = packedbits1 + (An1EN.SelectedIndex << 4)
         packedbits1 = packedbits1 + (An2EN.SelectedIndex)
     End Sub
     ''' <summary>

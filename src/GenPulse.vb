@@ -152,7 +152,7 @@ Public Module GenPulse
 
         f1.SP1.DiscardInBuffer()
         f1.SP1.DiscardOutBuffer()
-        Modbus.WriteMultipleRegisters(&H64, &H15, Modbus.modwrite.Count, Modbus.IntByte(Modbus.modwrite))
+        Modbus.WriteMultipleRegisters(100, 21, Modbus.modwrite.Count, Modbus.IntByte(Modbus.modwrite))
         Modbus.AwaitModbusResponse()
         Modbus.WriteSingleRegister(100, 0, 0)
 
