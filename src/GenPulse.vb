@@ -25,7 +25,6 @@ Public Module GenPulse
     ''' Set to 1 after a failed update so the next attempt resends without a new handshake.
     ''' </summary>
     Private failattempt As Integer
-    Private datacompress2 As Byte()
 
     Sub ReadGenPulseSet()
         f1.statusbx.Text = "Reading MODBUS"
@@ -500,10 +499,7 @@ Public Module GenPulse
         ' Trims the buffer by half the dropped count (CInt rounds halves to even) plus one more
         ' entry, so the converted bytes remain; the rounding can leave one entry more or fewer at
         ' the end, which falls in a last short record.
-        ReDim datacompress2(datacompress.Length - CInt(headercount / 2) - 2)
-        Array.Copy(datacompress, datacompress2, datacompress2.Length)
-        ReDim datacompress(datacompress2.Length - 1)
-        Array.Copy(datacompress2, datacompress, datacompress.Length)
+        ReDim Preserve datacompress(datacompress.Length - CInt(headercount / 2) - 2)
     End Sub
 
     Sub GenpulseDataUpdate()

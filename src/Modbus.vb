@@ -55,7 +55,6 @@ Public Module Modbus
     Public Function ReadHoldingRegisters(ByVal slaveaddress As Byte, ByVal startaddress As UInt16, ByVal numregisters As UInt16) As Integer
         'execution variable
         Dim j As Integer
-        Dim returnint As Integer
 
         'The command to be sent is built in bytes
         Dim data(7) As Byte

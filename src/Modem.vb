@@ -313,13 +313,13 @@ Module Modem
                 wifi = GenPulse.f1.VCWS.SelectedIndex
                 zone = GenPulse.f1.VCOZ.SelectedIndex
                 slave = GenPulse.f1.VCOD.SelectedIndex
-                GenPulse.f1.SP1.WriteLine("VCWS=" & wifi.ToString)
+                GenPulse.f1.SP1.WriteLine("VCWS=" & wifi)
                 AwaitModemResponse()
                 GenPulse.f1.SP1.DiscardInBuffer()
-                GenPulse.f1.SP1.WriteLine("VCOZ=" & zone.ToString)
+                GenPulse.f1.SP1.WriteLine("VCOZ=" & zone)
                 AwaitModemResponse()
                 GenPulse.f1.SP1.DiscardInBuffer()
-                GenPulse.f1.SP1.WriteLine("VCOD=" & slave.ToString)
+                GenPulse.f1.SP1.WriteLine("VCOD=" & slave)
                 AwaitModemResponse()
                 GenPulse.f1.SP1.DiscardInBuffer()
                 ' VCOI goes out as one character whose code is the number in the box. For
