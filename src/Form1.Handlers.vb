@@ -127,7 +127,9 @@ Partial Public Class Form1
     End Sub
 
     Private Sub dash_Click(ByVal sender As Object, ByVal e As EventArgs) Handles dash.Click
-        TabControl1.SelectTab(GenpulseDashTab)
+        ' The page is there only with Genpulse Only or after a good read; the ASCO 300 poll's
+        ' error path also presses this button.
+        If TabControl1.TabPages.Contains(GenpulseDashTab) Then TabControl1.SelectTab(GenpulseDashTab)
     End Sub
 
     Private Sub Fault_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Fault.Click

@@ -72,6 +72,9 @@ Public Class AscoTests
     <Fact>
     Sub AVersionOfZeroIsAModbusError()
         UI.Run(Sub(f)
+                   ' Also after the GenPulse page, whose Dashboard button the error path presses, was shown.
+                   Connect(f, "/dev/ttyUSB0", f.GenpulseOnlyMenuItem1)
+                   f.ConnectMenu.PerformClick()
                    Connect(f, Port, f.ASCOOnlyMenuItem1)
                    Seed(0, 1, 0, 1, 2080)
                    SetRegisters(52, 0)
