@@ -2004,6 +2004,7 @@ Partial Class Form1
         Me.TabControl1.Name = "TabControl1"
         Me.TabControl1.Size = New Size(884, 530)
         Me.SP1.ReadTimeout = 1000
+        Me.SP1.Encoding = System.Text.Encoding.GetEncoding(28591)
         Me.timeout.Interval = 100
         Me.ScreenUpdate.Interval = 100
         Me.LabelTimer.Interval = 2000

@@ -27,7 +27,7 @@ Public Class ModemTests
         UI.Run(Sub(f)
                    Connect(f, Port, f.WithModemToolStripMenuItem)
                    f.VCNN.Text = "Pump House"
-                   f.VCOI.Text = "65"
+                   f.VCOI.Text = "255"
                    f.VCWL.Text = "200"
                    f.VCEL.Text = "502"
                    f.VCWS.SelectedIndex = 1
@@ -38,7 +38,7 @@ Public Class ModemTests
                    Assert.Equal("Save Complete", f.statusbx.Text)
                    Clear(f)
                    UI.Item(f.FileMenu, "Read Settings").PerformClick()
-                   Assert.Equal({"Pump House", "65", "200", "502", "WEP", "57600"}, {f.VCNN.Text, f.VCOI.Text, f.VCWL.Text, f.VCEL.Text, f.VCWS.Text, f.VCB3.Text})
+                   Assert.Equal({"Pump House", "255", "200", "502", "WEP", "57600"}, {f.VCNN.Text, f.VCOI.Text, f.VCWL.Text, f.VCEL.Text, f.VCWS.Text, f.VCB3.Text})
                    ' Saved from the menu with Unit ID and the wireless port left empty.
                    f.VCOI.Text = ""
                    f.VCWL.Text = ""

@@ -86,7 +86,7 @@ Module Device
         Dim term As Integer
         Do
             If Not NextByte(c) Then Return
-            If c = 13 Then Continue Do
+            If c = 13 AndAlso line.ToString <> "VCOI=" Then Continue Do
             If (c = 0 OrElse c = 10) AndAlso line.ToString <> "VCOI=" Then
                 term = c
                 Exit Do
@@ -98,7 +98,7 @@ Module Device
         If cmd = "VCBC" Then
             Send({If(settings.ContainsKey("VCBC"), CByte(0), CByte(255))})
             Return
-        ElseIf cmd.EndsWith("?") Then
+        ElseIf cmd.EndsWith("?") AndAlso Not cmd.Contains("=") Then
             If Not settings.TryGetValue(cmd.TrimEnd("?"c), reply) Then reply = "WHAT?"
         ElseIf cmd.Contains("=") Then
             settings(cmd.Substring(0, cmd.IndexOf("="c))) = cmd.Substring(cmd.IndexOf("="c) + 1)
