@@ -268,18 +268,8 @@ Partial Public Class Form1
         ' Only a disconnected form opens the port. The menu checks and baud rate above change even
         ' when already connected.
         If ConnectMenu.Text = "Connect" Then
-            ' The port opens first, so a port that fails to open leaves the form as it was. A port
-            ' left open by a firmware update while disconnected is closed first, as With Modem
-            ' does.
-            Try
-                If SP1.IsOpen = True Then SP1.Close()
-                SP1.PortName = selectedcom
-                SP1.Open()
-            Catch ex As Exception
-                statusbx.Text = "Connection Failed"
-                statusbx.ForeColor = Color.Red
-                Exit Sub
-            End Try
+            ' The port opens first, so a port that fails to open leaves the form as it was.
+            If Not OpenSelectedPort() Then Exit Sub
             UpdateToolStripMenuItem.Enabled = True
             statusbx.Text = "Connected"
             statusbx.ForeColor = Color.Green
@@ -303,6 +293,24 @@ Partial Public Class Form1
         End If
     End Sub
 
+    ''' <summary>
+    ''' Opens the chosen port for a No Modem session. A port left open by a firmware update while
+    ''' disconnected is closed first, as With Modem does. A port that fails to open shows
+    ''' Connection Failed and gives False.
+    ''' </summary>
+    Private Function OpenSelectedPort() As Boolean
+        Try
+            If SP1.IsOpen = True Then SP1.Close()
+            SP1.PortName = selectedcom
+            SP1.Open()
+            Return True
+        Catch ex As Exception
+            statusbx.Text = "Connection Failed"
+            statusbx.ForeColor = Color.Red
+            Return False
+        End Try
+    End Function
+
     Private Sub ASCOOnlyMenuItem1_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ASCOOnlyMenuItem1.Click
         f1.GenpulseOnlyMenuItem1.Checked = False
         f1.ASCOOnlyMenuItem1.Checked = True
@@ -310,18 +318,8 @@ Partial Public Class Form1
         ' cannot change either while connected.
         LowBaud.PerformClick()
         If ConnectMenu.Text = "Connect" Then
-            ' The port opens first, so a port that fails to open leaves the form as it was. A port
-            ' left open by a firmware update while disconnected is closed first, as With Modem
-            ' does.
-            Try
-                If SP1.IsOpen = True Then SP1.Close()
-                SP1.PortName = selectedcom
-                SP1.Open()
-            Catch ex As Exception
-                statusbx.Text = "Connection Failed"
-                statusbx.ForeColor = Color.Red
-                Exit Sub
-            End Try
+            ' The port opens first, so a port that fails to open leaves the form as it was.
+            If Not OpenSelectedPort() Then Exit Sub
             UpdateToolStripMenuItem.Enabled = True
             statusbx.Text = "Connected"
             statusbx.ForeColor = Color.Green

@@ -169,45 +169,7 @@ Partial Public Class Form1
         result = MsgBox("Do you want to write these settings to memory?", vbYesNo)
         If result = vbYes Then
             Try
-                SP1.DiscardOutBuffer()
-                SP1.WriteLine("VCCS")
-                SP1.DiscardInBuffer()
-                response1 = SP1.ReadChar
-                ' timeout_Tick adds one to inc per tick, so the wait gives up once more than 20 ticks
-                ' of that timer have passed. inc starts from zero, whatever an earlier wait left.
-                inc = 0
-                timeout.Start()
-                ' ReadChar returns a character code, and 79 is the code of 'O', so the wait ends on
-                ' the first 'O' received. Each pass drops whatever else is buffered and reads one more
-                ' character.
-                Do Until response1 = 79
-                    SP1.DiscardInBuffer()
-                    response1 = SP1.ReadChar
-                    ' DoEvents lets the timeout timer tick on the UI thread while this loop runs;
-                    ' without it inc would never grow and the 20-tick limit could not end the loop.
-                    Application.DoEvents()
-                    statusbx.Text = "Writing To Memory"
-                    statusbx.ForeColor = Color.Blue
-                    ' inc is shared with writemem; the timer stops with the wait.
-                    If inc > 20 Then
-                        timeout.Stop()
-                        statusbx.Text = "SAVE FAILED"
-                        TabControl1.Enabled = True
-                        MenuStrip.Enabled = True
-                        statusbx.ForeColor = Color.Red
-                        LabelTimer.Start()
-                        inc = 0
-                        Exit Sub
-
-                    End If
-                Loop
-
-                If response1 = 79 Then
-                    statusbx.Text = "Save Complete"
-                    statusbx.ForeColor = Color.Blue
-                    timeout.Stop()
-                    LabelTimer.Start()
-                End If
+                writemem()
             Catch ex As TimeoutException
                 ' A modem that does not answer at all ends the wait the same way.
                 timeout.Stop()
@@ -598,13 +560,18 @@ Partial Public Class Form1
         SP1.DiscardInBuffer()
         response1 = SP1.ReadChar
 
+        ' timeout_Tick adds one to inc per tick, so the wait gives up once more than 20 ticks
+        ' of that timer have passed. inc starts from zero, whatever an earlier wait left.
         inc = 0
         timeout.Start()
-        ' This is the same wait as in SaveSettingsToolStripMenuItem_Click, but the tabs and menu
-        ' stay enabled while it runs.
+        ' ReadChar returns a character code, and 79 is the code of 'O', so the wait ends on
+        ' the first 'O' received. Each pass drops whatever else is buffered and reads one more
+        ' character. The tabs and menu stay as the caller left them while it runs.
         Do Until response1 = 79
             SP1.DiscardInBuffer()
             response1 = SP1.ReadChar
+            ' DoEvents lets the timeout timer tick on the UI thread while this loop runs;
+            ' without it inc would never grow and the 20-tick limit could not end the loop.
             Application.DoEvents()
             statusbx.Text = "Writing To Memory"
             statusbx.ForeColor = Color.Blue
